@@ -50,11 +50,11 @@ Public Class Form1
 
             rrr = gg.Width
             ttt = gg.Height
-            rrrr = rrr
-            tttt = ttt
             If rrr <= 100 Or ttt <= 100 Then
                 MsgBox("圖片的長度和寬度必須大於100像素")
             Else
+                rrrr = rrr
+                tttt = ttt
                 PictureBox1.Image = gg
                 PictureBox1.Size = New Size(rrr, ttt)
                 PictureBox3.Image = PictureBox1.Image
