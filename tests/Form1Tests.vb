@@ -136,7 +136,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub ExtractDrawsTheOutlineAndStartsAgainFromTheOpenedPicture()
         Open(Picture("a.png"))
-        Form.抽取線稿ToolStripMenuItem.PerformClick()
+        Answer(Form.抽取線稿ToolStripMenuItem)
         Assert.Equal(255, Gray(20, 20))
         Assert.Equal(255, Gray(160, 120))
         Assert.Equal(177, Gray(120, 120))
@@ -144,7 +144,7 @@ Public Class Form1Tests
         Assert.Equal(255, Gray(123, 120))
         Dim first = Form.PictureBox1.Image
 
-        Form.抽取線稿ToolStripMenuItem.PerformClick()
+        Answer(Form.抽取線稿ToolStripMenuItem)
         Assert.True(Same(first, Form.PictureBox1.Image))
     End Sub
 
@@ -152,13 +152,13 @@ Public Class Form1Tests
     Public Sub LineWidthWidensAndDarkenDeepensTheOutline()
         Open(Picture("a.png"))
         Form.TrackBar2.Value = 3
-        Form.抽取線稿ToolStripMenuItem.PerformClick()
+        Answer(Form.抽取線稿ToolStripMenuItem)
         Assert.Equal(0, Gray(123, 120))
         Assert.Equal(255, Gray(124, 120))
 
         Form.TrackBar2.Value = 1
         Form.TrackBar4.Value = 50
-        Form.抽取線稿ToolStripMenuItem.PerformClick()
+        Answer(Form.抽取線稿ToolStripMenuItem)
         Assert.Equal(0, Gray(120, 120))
         Assert.Equal(255, Gray(123, 120))
     End Sub
