@@ -27,8 +27,8 @@ Public Class Form1Tests
     End Sub
 
     ''' <summary>
-    ''' Clicks the item while a Timer hands each modal form that opens to the next reply, and closes
-    ''' any form more.
+    ''' Clicks the item while a Timer hands each modal form that opens to the next reply. A form
+    ''' beyond the replies is closed, so an unexpected message fails the test instead of hanging it.
     ''' </summary>
     Friend Shared Sub Answer(item As ToolStripMenuItem, ParamArray replies() As Action(Of Form))
         Dim t As New Timer With {.Interval = 100}
@@ -57,6 +57,7 @@ Public Class Form1Tests
     ''' <summary>The texts of the message boxes that Dismiss closed.</summary>
     Friend Shared ReadOnly Messages As New List(Of String)
 
+    ''' <summary>Closes a message box, keeping its text (Mono's message box holds it in msgbox_text).</summary>
     Friend Shared Sub Dismiss(d As Form)
         Messages.Add(CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)))
         d.Close()
