@@ -20,6 +20,7 @@ Public Class Form1
             ' picture is left unchanged.
             If rrr <= 100 Or ttt <= 100 Then
                 MsgBox("圖片的長度和寬度必須大於100像素")
+                gg.Dispose()
             Else
                 PictureBox1.Image = gg
                 PictureBox2.Image = gg
@@ -93,7 +94,12 @@ Public Class Form1
         Dim SaveFileDialog1 As New SaveFileDialog
         SaveFileDialog1.Filter = "圖片檔 (*.png;*.jpg;*.bmp;*.gif)|*.png;*.jpg;*.bmp;*.gif"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK And SaveFileDialog1.FileName.Trim <> "" Then
-            pic.Save(SaveFileDialog1.FileName)
+            Select Case IO.Path.GetExtension(SaveFileDialog1.FileName).ToLower
+                Case ".jpg", ".jpeg" : pic.Save(SaveFileDialog1.FileName, ImageFormat.Jpeg)
+                Case ".bmp" : pic.Save(SaveFileDialog1.FileName, ImageFormat.Bmp)
+                Case ".gif" : pic.Save(SaveFileDialog1.FileName, ImageFormat.Gif)
+                Case Else : pic.Save(SaveFileDialog1.FileName, ImageFormat.Png)
+            End Select
         End If
     End Sub
 

@@ -119,6 +119,14 @@ Public Class Form1Tests
         Using saved As New Bitmap(file)
             Assert.True(Same(Form.PictureBox1.Image, saved))
         End Using
+        ' The file name's extension picks the format, whatever the picture was opened from.
+        For Each kind In {("jpg", Imaging.ImageFormat.Jpeg), ("bmp", Imaging.ImageFormat.Bmp), ("gif", Imaging.ImageFormat.Gif)}
+            file = Path.Combine(Folder, "out." & kind.Item1)
+            Answer(Form.輸出圖片ToolStripMenuItem, Choose(file))
+            Using saved As New Bitmap(file)
+                Assert.Equal(kind.Item2, saved.RawFormat)
+            End Using
+        Next
     End Sub
 
     <Fact>
