@@ -104,9 +104,6 @@ Public Class Form1
     End Sub
 
     Private Sub 抽取線稿ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 抽取線稿ToolStripMenuItem.Click
-
-        Dim t1 As DateTime
-        t1 = Now
         ' All work starts again from PictureBox4, which holds the loaded source, so repeated runs
         ' do not stack on the previous result.
         PictureBox1.Image = PictureBox4.Image
@@ -121,7 +118,6 @@ Public Class Form1
         Dim 粗糙度 = TrackBar3.Value
         ' TrackBar4 runs 10 to 50, so this gives 1 to 5 after Integer rounding.
         Dim 加深顏色 As Integer = TrackBar4.Value / 10
-        Dim 加深顏程度 = 粗糙度
 
         Dim i, j As Int32
 
@@ -144,16 +140,13 @@ Public Class Form1
                 Dim bmpdat As BitmapData = aaa.LockBits(rect, ImageLockMode.ReadWrite, aaa.PixelFormat)
                 Dim Ag As IntPtr = bmpdat.Scan0
                 Dim bn As Integer = bmpdat.Stride * h
-                Dim rect2 As New Rectangle(0, 0, w, h)
 
                 ' MYBMP is locked with aaa's rectangle and read for bn bytes, so both bitmaps must
                 ' share size and format.
                 Dim bmpdat2 As BitmapData = MYBMP.LockBits(rect, ImageLockMode.ReadWrite, MYBMP.PixelFormat)
 
                 Dim Ag2 As IntPtr = bmpdat2.Scan0
-                Dim bn2 As Integer = bmpdat2.Stride * h
                 Dim br As Byte = bmpdat.Stride \ aaa.Width
-                Dim br2 As Byte = bmpdat2.Stride \ MYBMP.Width
                 Dim RGBValues(bn - 1) As Byte
                 Marshal.Copy(Ag, RGBValues, 0, bn)
                 Dim RGBValues2(bn - 1) As Byte
@@ -162,7 +155,7 @@ Public Class Form1
                 Dim P = aaa.Width
                 Dim S = RGBValues.Length
 
-                Dim R336, G336, B336, R As Integer
+                Dim R336, G336, B336 As Integer
 
                 Dim ea As Integer = 1 '半徑
                 Dim ba As Integer = 3 + (ea - 1) * 2 '長度
@@ -211,9 +204,6 @@ Public Class Form1
                         B336 = 0
                     End If
 
-                    If R > 255 Then
-                        R = 255
-                    End If
                     RGBValues(y) = R336
                     RGBValues(y + 1) = G336
                     RGBValues(y + 2) = B336
@@ -223,9 +213,6 @@ Public Class Form1
                 Marshal.Copy(RGBValues, 0, Ag, bn)
                 aaa.UnlockBits(bmpdat)
                 MYBMP.UnlockBits(bmpdat2)
-
-                Dim TimeLong As TimeSpan
-                TimeLong = Now.Subtract(t1)
 
                 PictureBox2.Image = aaa
 
@@ -251,12 +238,9 @@ Public Class Form1
             MYBMP = New Bitmap(PictureBox2.Image)
             w = MYBMP.Width
             h = MYBMP.Height
-            Dim rect2 As New Rectangle(0, 0, w, h)
             Dim bmpdat2 As BitmapData = MYBMP.LockBits(rect, ImageLockMode.ReadWrite, MYBMP.PixelFormat)
             Dim Ag2 As IntPtr = bmpdat2.Scan0
-            Dim bn2 As Integer = bmpdat2.Stride * h
             Dim br As Byte = bmpdat.Stride \ aaa.Width
-            Dim br2 As Byte = bmpdat2.Stride \ MYBMP.Width
             Dim RGBValues(bn - 1) As Byte
             Marshal.Copy(Ag, RGBValues, 0, bn)
             Dim RGBValues2(bn - 1) As Byte
@@ -320,9 +304,6 @@ Public Class Form1
             aaa.UnlockBits(bmpdat)
             MYBMP.UnlockBits(bmpdat2)
 
-            Dim TimeLong As TimeSpan
-            TimeLong = Now.Subtract(t1)
-
         Catch ex As System.SystemException
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
@@ -342,17 +323,13 @@ Public Class Form1
             Dim bmpdat3 As BitmapData = aaa.LockBits(rect3, ImageLockMode.ReadWrite, aaa.PixelFormat)
             Dim Ag3 As IntPtr = bmpdat3.Scan0
             Dim bn3 As Integer = bmpdat3.Stride * h
-            Dim rect9 As New Rectangle(0, 0, w, h)
             Dim bmpdat4 As BitmapData = MYBMP.LockBits(rect3, ImageLockMode.ReadWrite, MYBMP.PixelFormat)
             Dim Ag4 As IntPtr = bmpdat4.Scan0
-            Dim bn4 As Integer = bmpdat4.Stride * h
             Dim b1 As Byte = bmpdat3.Stride \ aaa.Width
-            Dim b2 As Byte = bmpdat4.Stride \ MYBMP.Width
             Dim RGBValues3(bn3 - 1) As Byte
             Marshal.Copy(Ag3, RGBValues3, 0, bn3)
             Dim RGBValues4(bn3 - 1) As Byte
             Marshal.Copy(Ag4, RGBValues4, 0, bn3)
-            Marshal.Copy(Ag3, RGBValues3, 0, bn3)
 
             Dim WW, HH As Integer
             WW = aaa.Width
@@ -417,8 +394,7 @@ Public Class Form1
                     Avg44 = 255
                 End If
 
-                R22 = Avg44
-                R22 = arr99(R22)
+                R22 = arr99(Avg44)
                 If R22 > 255 Then R22 = 255
                 If R22 < 0 Then R22 = 0
                 ' The result is inverted so no difference gives white and strong edges give dark
@@ -433,9 +409,6 @@ Public Class Form1
             Marshal.Copy(RGBValues3, 0, Ag3, bn3)
             aaa.UnlockBits(bmpdat3)
             MYBMP.UnlockBits(bmpdat4)
-
-            Dim TimeLong As TimeSpan
-            TimeLong = Now.Subtract(t1)
             ' PictureBox4 still holds the source, so another run reuses it.
             PictureBox1.Image = aaa
 
