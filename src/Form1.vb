@@ -6,31 +6,31 @@ Public Class Form1
     ''' <summary>
     ''' These hold the full-size width and height, which the zoom items scale.
     ''' </summary>
-    Dim rrrr, tttt As Integer
+    Dim fullWidth, fullHeight As Integer
 
     Private Sub 輸入圖片ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 輸入圖片ToolStripMenuItem.Click
         OpenFileDialog1.Filter = "圖片檔 (*.png;*.jpg;*.bmp;*.gif;*.tif)|*.png;*.jpg;*.bmp;*.gif;*.tif"
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim gg As Bitmap
-            gg = New Bitmap(OpenFileDialog1.FileName)
-            Dim rrr, ttt As Integer
-            rrr = gg.Width
-            ttt = gg.Height
+            Dim pic As Bitmap
+            pic = New Bitmap(OpenFileDialog1.FileName)
+            Dim w, h As Integer
+            w = pic.Width
+            h = pic.Height
             ' An image whose width or height is 100 pixels or less is rejected, and the shown
             ' picture is left unchanged.
-            If rrr <= 100 Or ttt <= 100 Then
+            If w <= 100 Or h <= 100 Then
                 MsgBox("圖片的長度和寬度必須大於100像素")
-                gg.Dispose()
+                pic.Dispose()
             Else
-                PictureBox1.Image = gg
-                PictureBox2.Image = gg
-                PictureBox3.Image = gg
+                PictureBox1.Image = pic
+                PictureBox2.Image = pic
+                PictureBox3.Image = pic
                 ' PictureBox4 keeps the source image that extraction starts from.
-                PictureBox4.Image = gg
+                PictureBox4.Image = pic
                 ' PictureBox1 stretches its image, so its size sets the zoom.
-                PictureBox1.Size = New Size(rrr, ttt)
-                rrrr = rrr
-                tttt = ttt
+                PictureBox1.Size = New Size(w, h)
+                fullWidth = w
+                fullHeight = h
             End If
         End If
     End Sub
@@ -43,21 +43,21 @@ Public Class Form1
 
     Private Sub 貼上圖片ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 貼上圖片ToolStripMenuItem.Click
         Try
-            Dim gg As Bitmap
+            Dim pic As Bitmap
             ' If the clipboard holds no image, the Bitmap constructor throws, and the Catch shows
             ' the message.
-            gg = New Bitmap(My.Computer.Clipboard.GetImage)
-            Dim rrr, ttt As Integer
+            pic = New Bitmap(My.Computer.Clipboard.GetImage)
+            Dim w, h As Integer
 
-            rrr = gg.Width
-            ttt = gg.Height
-            If rrr <= 100 Or ttt <= 100 Then
+            w = pic.Width
+            h = pic.Height
+            If w <= 100 Or h <= 100 Then
                 MsgBox("圖片的長度和寬度必須大於100像素")
             Else
-                rrrr = rrr
-                tttt = ttt
-                PictureBox1.Image = gg
-                PictureBox1.Size = New Size(rrr, ttt)
+                fullWidth = w
+                fullHeight = h
+                PictureBox1.Image = pic
+                PictureBox1.Size = New Size(w, h)
                 PictureBox3.Image = PictureBox1.Image
                 PictureBox2.Image = PictureBox1.Image
                 PictureBox4.Image = PictureBox1.Image
@@ -68,24 +68,24 @@ Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
-        PictureBox1.Width = rrrr
-        PictureBox1.Height = tttt
+        PictureBox1.Width = fullWidth
+        PictureBox1.Height = fullHeight
     End Sub
 
     Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
         ' Integer assignment rounds. For example, 301 / 2 = 150.5 becomes 150.
-        PictureBox1.Width = rrrr / 2
-        PictureBox1.Height = tttt / 2
+        PictureBox1.Width = fullWidth / 2
+        PictureBox1.Height = fullHeight / 2
     End Sub
 
     Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click
-        PictureBox1.Width = rrrr / 4
-        PictureBox1.Height = tttt / 4
+        PictureBox1.Width = fullWidth / 4
+        PictureBox1.Height = fullHeight / 4
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
-        PictureBox1.Width = rrrr / 8
-        PictureBox1.Height = tttt / 8
+        PictureBox1.Width = fullWidth / 8
+        PictureBox1.Height = fullHeight / 8
     End Sub
 
     Private Sub 輸出圖片ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 輸出圖片ToolStripMenuItem.Click
@@ -425,8 +425,8 @@ Public Class Form1
         PictureBox2.Image = PictureBox1.Image
         PictureBox3.Image = PictureBox1.Image
         PictureBox4.Image = PictureBox1.Image
-        rrrr = PictureBox1.Width
-        tttt = PictureBox1.Height
+        fullWidth = PictureBox1.Width
+        fullHeight = PictureBox1.Height
         WindowState = FormWindowState.Maximized
     End Sub
 End Class
