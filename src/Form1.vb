@@ -168,14 +168,14 @@ Public Class Form1
                     R336 = 0
                     B336 = 0
                     G336 = 0
-                    For R23 As Integer = 0 To ba - 1
-                        For B23 As Integer = 0 To ba - 1
+                    For ia As Integer = 0 To ba - 1
+                        For ja As Integer = 0 To ba - 1
                             ' Reads come from the untouched copy RGBValues2, so pixels already
                             ' averaged in this pass never feed their neighbours. Only the first
                             ' three bytes of each pixel are written; the fourth keeps its value.
-                            R336 = R336 + RGBValues2(y + P * ea * 4 + ea * 4 - P * R23 * 4 - B23 * 4)
-                            G336 = G336 + RGBValues2(y + P * ea * 4 + ea * 4 - P * R23 * 4 - B23 * 4 + 1)
-                            B336 = B336 + RGBValues2(y + P * ea * 4 + ea * 4 - P * R23 * 4 - B23 * 4 + 2)
+                            R336 = R336 + RGBValues2(y + P * ea * 4 + ea * 4 - P * ia * 4 - ja * 4)
+                            G336 = G336 + RGBValues2(y + P * ea * 4 + ea * 4 - P * ia * 4 - ja * 4 + 1)
+                            B336 = B336 + RGBValues2(y + P * ea * 4 + ea * 4 - P * ia * 4 - ja * 4 + 2)
                         Next
                     Next
                     ' "/" gives a Double, and assigning it to Integer rounds it. For example, 1000
@@ -337,9 +337,9 @@ Public Class Form1
             Dim Avg44, R22, G22, B22 As Integer
 
             Dim y44 As Integer
-            Dim 加深顏程度3 = TrackBar2.Value
-            ' TrackBar2 values 1, 2 and 3 give window sides of 3, 5 and 7. The radius is 加深顏程度3.
-            Dim 半徑3 = 3 + (加深顏程度3 - 1) * 2
+            Dim 線條粗細 = TrackBar2.Value
+            ' TrackBar2 values 1, 2 and 3 give window sides of 3, 5 and 7. The radius is 線條粗細.
+            Dim 長度 = 3 + (線條粗細 - 1) * 2
             Dim arr99(255) As Integer
             Dim y99 As Integer
             ' Each table entry multiplies the gray by 加深顏色. At 5, 255 maps to 1275, which is
@@ -348,27 +348,27 @@ Public Class Form1
                 arr99(y99) = y99 * 加深顏色
             Next
 
-            ' The margin skips 加深顏程度3 rows and pixels at each end so every window read stays
+            ' The margin skips 線條粗細 rows and pixels at each end so every window read stays
             ' inside the buffer. Pixels in that margin are never written and keep the blended
             ' colours.
-            For y44 = WW * 加深顏程度3 * 4 + 加深顏程度3 * 4 To HH - b1 - WW * 加深顏程度3 * 4 - 加深顏程度3 * 4 Step b1
+            For y44 = WW * 線條粗細 * 4 + 線條粗細 * 4 To HH - b1 - WW * 線條粗細 * 4 - 線條粗細 * 4 Step b1
                 R22 = 0
                 G22 = 0
                 B22 = 0
-                For ia As Integer = 0 To 半徑3 - 1
-                    For ja As Integer = 0 To 半徑3 - 1
-                        R22 = R22 + RGBValues4(y44 + WW * 加深顏程度3 * 4 + 加深顏程度3 * 4 - WW * ia * 4 - ja * 4)
-                        G22 = G22 + RGBValues4(y44 + WW * 加深顏程度3 * 4 + 加深顏程度3 * 4 - WW * ia * 4 - ja * 4 + 1)
-                        B22 = B22 + RGBValues4(y44 + WW * 加深顏程度3 * 4 + 加深顏程度3 * 4 - WW * ia * 4 - ja * 4 + 2)
+                For ia As Integer = 0 To 長度 - 1
+                    For ja As Integer = 0 To 長度 - 1
+                        R22 = R22 + RGBValues4(y44 + WW * 線條粗細 * 4 + 線條粗細 * 4 - WW * ia * 4 - ja * 4)
+                        G22 = G22 + RGBValues4(y44 + WW * 線條粗細 * 4 + 線條粗細 * 4 - WW * ia * 4 - ja * 4 + 1)
+                        B22 = B22 + RGBValues4(y44 + WW * 線條粗細 * 4 + 線條粗細 * 4 - WW * ia * 4 - ja * 4 + 2)
                     Next
                 Next
                 ' This takes the window sum minus centre times window size, which equals the sum
                 ' of (neighbour - centre). A flat area gives 0, which becomes white below. For
                 ' example, with a 3x3 window, centre 100 and eight neighbours of 160: 1380 - 900 =
                 ' 480, clamped to 255.
-                R22 = R22 - RGBValues4(y44) + RGBValues4(y44) * (1 - 半徑3 * 半徑3)
-                G22 = G22 - RGBValues4(y44 + 1) + RGBValues4(y44 + 1) * (1 - 半徑3 * 半徑3)
-                B22 = B22 - RGBValues4(y44 + 2) + RGBValues4(y44 + 2) * (1 - 半徑3 * 半徑3)
+                R22 = R22 - RGBValues4(y44) + RGBValues4(y44) * (1 - 長度 * 長度)
+                G22 = G22 - RGBValues4(y44 + 1) + RGBValues4(y44 + 1) * (1 - 長度 * 長度)
+                B22 = B22 - RGBValues4(y44 + 2) + RGBValues4(y44 + 2) * (1 - 長度 * 長度)
 
                 If R22 > 255 Then
                     R22 = 255
