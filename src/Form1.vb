@@ -111,7 +111,7 @@ Public Class Form1
         PictureBox3.Image = PictureBox4.Image
 
         Dim w, h As Integer
-        Dim aaa As Bitmap
+        Dim bmp As Bitmap
         Dim MYBMP As Bitmap
 
 
@@ -128,31 +128,31 @@ Public Class Form1
                 ' Each pass reads the output of the pass before it. TrackBar1 gives 1 to 3 passes
                 ' of a 3x3 box average.
                 PictureBox3.Image = PictureBox2.Image
-                aaa = New Bitmap(PictureBox2.Image)
+                bmp = New Bitmap(PictureBox2.Image)
                 MYBMP = New Bitmap(PictureBox3.Image)
 
-                w = aaa.Width
-                h = aaa.Height
+                w = bmp.Width
+                h = bmp.Height
                 Dim rect As New Rectangle(0, 0, w, h)
 
                 ' New Bitmap(image) yields 32-bit ARGB, so the stride is width*4. The fixed *4
                 ' pixel and P*4 row offsets rely on that.
-                Dim bmpdat As BitmapData = aaa.LockBits(rect, ImageLockMode.ReadWrite, aaa.PixelFormat)
+                Dim bmpdat As BitmapData = bmp.LockBits(rect, ImageLockMode.ReadWrite, bmp.PixelFormat)
                 Dim Ag As IntPtr = bmpdat.Scan0
                 Dim bn As Integer = bmpdat.Stride * h
 
-                ' MYBMP is locked with aaa's rectangle and read for bn bytes, so both bitmaps must
+                ' MYBMP is locked with bmp's rectangle and read for bn bytes, so both bitmaps must
                 ' share size and format.
                 Dim bmpdat2 As BitmapData = MYBMP.LockBits(rect, ImageLockMode.ReadWrite, MYBMP.PixelFormat)
 
                 Dim Ag2 As IntPtr = bmpdat2.Scan0
-                Dim br As Byte = bmpdat.Stride \ aaa.Width
+                Dim br As Byte = bmpdat.Stride \ bmp.Width
                 Dim RGBValues(bn - 1) As Byte
                 Marshal.Copy(Ag, RGBValues, 0, bn)
                 Dim RGBValues2(bn - 1) As Byte
                 Marshal.Copy(Ag2, RGBValues2, 0, bn)
 
-                Dim P = aaa.Width
+                Dim P = bmp.Width
                 Dim S = RGBValues.Length
 
                 Dim R336, G336, B336 As Integer
@@ -211,10 +211,10 @@ Public Class Form1
                 Next
                 System.GC.Collect()
                 Marshal.Copy(RGBValues, 0, Ag, bn)
-                aaa.UnlockBits(bmpdat)
+                bmp.UnlockBits(bmpdat)
                 MYBMP.UnlockBits(bmpdat2)
 
-                PictureBox2.Image = aaa
+                PictureBox2.Image = bmp
 
 
             Catch ex As System.SystemException
@@ -225,14 +225,14 @@ Public Class Form1
         Next
 
         Try
-            ' aaa is the source and MYBMP is the blurred image. The source weight is 粗糙度/10 and
+            ' bmp is the source and MYBMP is the blurred image. The source weight is 粗糙度/10 and
             ' the blur gets the rest. For example, with 粗糙度 3, source 200 and blur 100: 60 + 70 =
             ' 130.
-            aaa = New Bitmap(PictureBox1.Image)
-            w = aaa.Width
-            h = aaa.Height
+            bmp = New Bitmap(PictureBox1.Image)
+            w = bmp.Width
+            h = bmp.Height
             Dim rect As New Rectangle(0, 0, w, h)
-            Dim bmpdat As BitmapData = aaa.LockBits(rect, ImageLockMode.ReadWrite, aaa.PixelFormat)
+            Dim bmpdat As BitmapData = bmp.LockBits(rect, ImageLockMode.ReadWrite, bmp.PixelFormat)
             Dim Ag As IntPtr = bmpdat.Scan0
             Dim bn As Integer = bmpdat.Stride * h
             MYBMP = New Bitmap(PictureBox2.Image)
@@ -240,7 +240,7 @@ Public Class Form1
             h = MYBMP.Height
             Dim bmpdat2 As BitmapData = MYBMP.LockBits(rect, ImageLockMode.ReadWrite, MYBMP.PixelFormat)
             Dim Ag2 As IntPtr = bmpdat2.Scan0
-            Dim br As Byte = bmpdat.Stride \ aaa.Width
+            Dim br As Byte = bmpdat.Stride \ bmp.Width
             Dim RGBValues(bn - 1) As Byte
             Marshal.Copy(Ag, RGBValues, 0, bn)
             Dim RGBValues2(bn - 1) As Byte
@@ -301,13 +301,13 @@ Public Class Form1
             Next
 
             Marshal.Copy(RGBValues, 0, Ag, bn)
-            aaa.UnlockBits(bmpdat)
+            bmp.UnlockBits(bmpdat)
             MYBMP.UnlockBits(bmpdat2)
 
         Catch ex As System.SystemException
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
-        PictureBox2.Image = aaa
+        PictureBox2.Image = bmp
 
         System.GC.Collect()
 
@@ -315,24 +315,24 @@ Public Class Form1
         PictureBox3.Image = PictureBox2.Image
 
         Try
-            aaa = New Bitmap(PictureBox2.Image)
+            bmp = New Bitmap(PictureBox2.Image)
             MYBMP = New Bitmap(PictureBox3.Image)
-            w = aaa.Width
-            h = aaa.Height
+            w = bmp.Width
+            h = bmp.Height
             Dim rect3 As New Rectangle(0, 0, w, h)
-            Dim bmpdat3 As BitmapData = aaa.LockBits(rect3, ImageLockMode.ReadWrite, aaa.PixelFormat)
+            Dim bmpdat3 As BitmapData = bmp.LockBits(rect3, ImageLockMode.ReadWrite, bmp.PixelFormat)
             Dim Ag3 As IntPtr = bmpdat3.Scan0
             Dim bn3 As Integer = bmpdat3.Stride * h
             Dim bmpdat4 As BitmapData = MYBMP.LockBits(rect3, ImageLockMode.ReadWrite, MYBMP.PixelFormat)
             Dim Ag4 As IntPtr = bmpdat4.Scan0
-            Dim b1 As Byte = bmpdat3.Stride \ aaa.Width
+            Dim b1 As Byte = bmpdat3.Stride \ bmp.Width
             Dim RGBValues3(bn3 - 1) As Byte
             Marshal.Copy(Ag3, RGBValues3, 0, bn3)
             Dim RGBValues4(bn3 - 1) As Byte
             Marshal.Copy(Ag4, RGBValues4, 0, bn3)
 
             Dim WW, HH As Integer
-            WW = aaa.Width
+            WW = bmp.Width
             HH = RGBValues3.Length
             Dim Avg44, R22, G22, B22 As Integer
 
@@ -407,10 +407,10 @@ Public Class Form1
             System.GC.Collect()
 
             Marshal.Copy(RGBValues3, 0, Ag3, bn3)
-            aaa.UnlockBits(bmpdat3)
+            bmp.UnlockBits(bmpdat3)
             MYBMP.UnlockBits(bmpdat4)
             ' PictureBox4 still holds the source, so another run reuses it.
-            PictureBox1.Image = aaa
+            PictureBox1.Image = bmp
 
         Catch ex As System.SystemException
             MsgBox(ex.Message, MsgBoxStyle.Critical)
