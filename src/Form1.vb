@@ -236,8 +236,6 @@ Public Class Form1
             Dim Ag As IntPtr = bmpdat.Scan0
             Dim bn As Integer = bmpdat.Stride * h
             MYBMP = New Bitmap(PictureBox2.Image)
-            w = MYBMP.Width
-            h = MYBMP.Height
             Dim bmpdat2 As BitmapData = MYBMP.LockBits(rect, ImageLockMode.ReadWrite, MYBMP.PixelFormat)
             Dim Ag2 As IntPtr = bmpdat2.Scan0
             Dim br As Byte = bmpdat.Stride \ bmp.Width
